@@ -15,8 +15,6 @@ Partial Public Class FormMain
     '<Out>  'コントロール配列（Pic写真）
     '<Out>  'コントロール配列（BigB）
 
-    Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" Alias "WritePrivateProfileString" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    Declare Auto Function GetPrivateProfileInt Lib "KERNEL32.DLL" Alias "GetPrivateProfileInt" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
 
 
     Private Sub FormMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -287,7 +285,7 @@ ErrHand:
         Else
             ' Option Compare Text makes this path comparison case-insensitive. aPic means the
             ' dragged file is an album photo, so its own slot must be refreshed as well.
-            If AlbumPath = Path.GetDirectoryName(f) Then
+            If Path.GetFullPath(AlbumPath) = Path.GetDirectoryName(f) Then
                 aPic = True
             End If
         End If
@@ -310,7 +308,7 @@ ErrHand:
         If aPic = False And tPic = False Then
             ' Photos from the temp store are moved out of it with their comment. Files from
             ' elsewhere are copied and left where they were.
-            If Path.GetDirectoryName(f) = TempPath Then
+            If Path.GetDirectoryName(f) = Path.GetFullPath(TempPath) Then
                 tFileComment = Path.ChangeExtension(f, ".txt")
                 File.Move(f, tFile)
                 If File.Exists(tFileComment) Then
@@ -323,7 +321,7 @@ ErrHand:
         Else
             If aPic = False And tPic = True Then
                 'このときは移動してきたのとおきかえ場所が上書き
-                If Path.GetDirectoryName(f) = TempPath Then
+                If Path.GetDirectoryName(f) = Path.GetFullPath(TempPath) Then
                     Dim t1File As String
                     Dim t2File As String
 

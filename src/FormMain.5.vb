@@ -21,7 +21,7 @@ Partial Public Class FormMain
         ' New photos are numbered on from the last existing one and saved as 001P.jpg to 100P.jpg.
         Dim PNo As Integer = EndPicNo + 1
 
-        Dim pform As New ProgressDialog
+        Dim pform As New ProgressForm
 
         Dim cnt As Integer
         pform.Title = "画像取り込み中"

@@ -202,8 +202,8 @@ ErrorHandler:   ' エラー発生時の飛び先
         If Not BtnOK.Enabled Then
             ' カテゴリーの削除
             For n = 1 To Len(CategoryPath)
-                If (Left(Right(CategoryPath, NameCnt), 1) <> "\") Then
-                    TargetName = Right(CategoryPath, NameCnt)
+                If (Strings.Left(Strings.Right(CategoryPath, NameCnt), 1) <> "\") Then
+                    TargetName = Strings.Right(CategoryPath, NameCnt)
                     NameCnt = NameCnt + 1
                 Else
                     Exit For
@@ -221,8 +221,8 @@ ErrorHandler:   ' エラー発生時の飛び先
         Else
             ' アルバムの削除
             For n = 1 To Len(AlbumPath)
-                If (Left(Right(AlbumPath, NameCnt), 1) <> "\") Then
-                    TargetName = Right(AlbumPath, NameCnt)
+                If (Strings.Left(Strings.Right(AlbumPath, NameCnt), 1) <> "\") Then
+                    TargetName = Strings.Right(AlbumPath, NameCnt)
                     NameCnt = NameCnt + 1
                 Else
                     Exit For
