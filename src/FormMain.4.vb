@@ -55,7 +55,7 @@ Partial Public Class FormMain
         '実Gの作成
         g = Graphics.FromImage(PicArray(PicIndex).Image)
 
-        Bmpg = New System.Drawing.Bitmap(FilePath)
+        Bmpg = New System.Drawing.Bitmap(Path.GetFullPath(FilePath))
 
         ' From here until ErrorTrap is restored, failing lines are skipped instead of aborting. A
         ' missing or malformed Exif entry then leaves its slot empty rather than ending the
@@ -325,7 +325,7 @@ ErrorTrap:
             Me.PicP.Image = New System.Drawing.Bitmap(Me.PicP.Size.Width, Me.PicP.Size.Height)
             g2 = Graphics.FromImage(Me.PicP.Image)
 
-            Bmpg = New System.Drawing.Bitmap(PicName)
+            Bmpg = New System.Drawing.Bitmap(Path.GetFullPath(PicName))
             g2.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
 
             Dim ImageWidthP As Integer
@@ -706,7 +706,7 @@ ErrorTrap:
         Dim SrcComment As String
 
         'アルバム以外からのドロップは無視
-        If AlbumPath <> Path.GetDirectoryName(e.Data.GetData(DataFormats.FileDrop)(0)) Then Exit Sub
+        If Path.GetFullPath(AlbumPath) <> Path.GetDirectoryName(e.Data.GetData(DataFormats.FileDrop)(0)) Then Exit Sub
 
         If File.Exists(e.Data.GetData(DataFormats.FileDrop)(0)) Then
             SrcPath = e.Data.GetData(DataFormats.FileDrop)(0)

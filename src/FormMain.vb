@@ -24,7 +24,7 @@ Partial Public Class FormMain
 	''' The alias is the ANSI FindWindowA, so titles are converted to the system code page before
 	''' matching. Passing Nothing as the class name matches windows of any class.
 	''' </summary>
-	Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+	Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpClassName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
 
     'Windows フォーム デザイナで必要です。
     Private components As System.ComponentModel.IContainer

@@ -68,7 +68,7 @@ ErrorHandler:
         Pic.Image = New Bitmap(Pic.Size.Width, Pic.Size.Height)
         PicGr = Graphics.FromImage(Pic.Image)
 
-        picB = New Bitmap(TargetPic)
+        picB = New Bitmap(Path.GetFullPath(TargetPic))
 
         Dim fs As Object
         fs = New FileStream(TargetPic, FileMode.Open, FileAccess.Read)
@@ -156,7 +156,7 @@ ErrorHandler:
             CBox.Text = "ウィンドウサイズ"
             Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
             Pic.SizeMode = PictureBoxSizeMode.AutoSize
-            Pic.Image = Image.FromFile(Tool.SelPic)
+            Pic.Image = Image.FromFile(Path.GetFullPath(Tool.SelPic))
         End If
 
         Exit Sub
@@ -281,7 +281,7 @@ ErrorHandler:
 
         Dim PrintPic As Image
 
-        PrintPic = Image.FromFile(NowPicName)
+        PrintPic = Image.FromFile(Path.GetFullPath(NowPicName))
 
         Dim fs As Object
         fs = New FileStream(NowPicName, FileMode.Open, FileAccess.Read)
