@@ -1,0 +1,62 @@
+' Stand-in for Windows Explorer (explorer.exe), which the album screen starts: with
+' "::{20D04FE0-3AEA-1069-A2D8-08002B30309D}" (My Computer) it lists the user's home folder, with
+' "/n,<folder>" that folder. A double-click opens a sub-folder; the selected files are dragged out
+' as a FileDrop, which is how photos reach the album here.
+Imports System.IO
+Imports System.Windows.Forms
+
+Public Class ExplorerForm
+    Inherits Form
+
+    Private WithEvents List As New ListView()
+    Private m_Folder As String
+
+    <STAThread()> _
+    Public Shared Sub Main(ByVal Args() As String)
+        Dim Folder As String = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)
+        If Args.Length > 0 AndAlso Args(0).StartsWith("/n,") Then
+            Folder = Args(0).Substring(3)
+        End If
+        Application.Run(New ExplorerForm(Folder))
+    End Sub
+
+    Public Sub New(ByVal Folder As String)
+        List.Dock = DockStyle.Fill
+        List.View = View.Details
+        List.MultiSelect = True
+        List.FullRowSelect = True
+        List.Columns.Add("Name", 400)
+        Controls.Add(List)
+        Size = New Drawing.Size(520, 420)
+        ShowFolder(Folder)
+    End Sub
+
+    Private Sub ShowFolder(ByVal Folder As String)
+        m_Folder = Path.GetFullPath(Folder)
+        Text = m_Folder
+        List.Items.Clear()
+        For Each SubFolder As String In Directory.GetDirectories(m_Folder)
+            List.Items.Add(New ListViewItem(Path.GetFileName(SubFolder) & "/") With {.Tag = SubFolder})
+        Next
+        For Each FileName As String In Directory.GetFiles(m_Folder)
+            List.Items.Add(New ListViewItem(Path.GetFileName(FileName)) With {.Tag = FileName})
+        Next
+    End Sub
+
+    Private Sub List_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles List.DoubleClick
+        If List.SelectedItems.Count = 1 AndAlso Directory.Exists(CStr(List.SelectedItems(0).Tag)) Then
+            ShowFolder(CStr(List.SelectedItems(0).Tag))
+        End If
+    End Sub
+
+    Private Sub List_ItemDrag(ByVal sender As Object, ByVal e As ItemDragEventArgs) Handles List.ItemDrag
+        Dim Files As New List(Of String)
+        For Each Item As ListViewItem In List.SelectedItems
+            If File.Exists(CStr(Item.Tag)) Then Files.Add(CStr(Item.Tag))
+        Next
+        If Files.Count > 0 Then
+            List.DoDragDrop(New DataObject(DataFormats.FileDrop, Files.ToArray()), DragDropEffects.Copy Or DragDropEffects.Move)
+        End If
+    End Sub
+
+End Class
