@@ -1,8 +1,9 @@
 ' Stand-in for Windows Explorer (explorer.exe), which the album screen starts: with
 ' "::{20D04FE0-3AEA-1069-A2D8-08002B30309D}" (My Computer) it lists the user's home folder, with
-' "/n,<folder>" that folder. A double-click opens a sub-folder; the selected files are dragged out
-' as a FileDrop, which is how photos reach the album here.
+' "/n,<folder>" that folder. A double-click opens a sub-folder; dragging a file drags it, or all
+' the checked files, out as a FileDrop, which is how photos reach the album here.
 Imports System.IO
+Imports System.Linq
 Imports System.Windows.Forms
 
 Public Class ExplorerForm
@@ -23,7 +24,7 @@ Public Class ExplorerForm
     Public Sub New(ByVal Folder As String)
         List.Dock = DockStyle.Fill
         List.View = View.Details
-        List.MultiSelect = True
+        List.CheckBoxes = True
         List.FullRowSelect = True
         List.Columns.Add("Name", 400)
         Controls.Add(List)
@@ -35,10 +36,13 @@ Public Class ExplorerForm
         m_Folder = Path.GetFullPath(Folder)
         Text = m_Folder
         List.Items.Clear()
-        For Each SubFolder As String In Directory.GetDirectories(m_Folder)
+        If Directory.GetParent(m_Folder) IsNot Nothing Then
+            List.Items.Add(New ListViewItem("../") With {.Tag = Directory.GetParent(m_Folder).FullName})
+        End If
+        For Each SubFolder As String In Directory.GetDirectories(m_Folder).OrderBy(Function(Name) Name)
             List.Items.Add(New ListViewItem(Path.GetFileName(SubFolder) & "/") With {.Tag = SubFolder})
         Next
-        For Each FileName As String In Directory.GetFiles(m_Folder)
+        For Each FileName As String In Directory.GetFiles(m_Folder).OrderBy(Function(Name) Name)
             List.Items.Add(New ListViewItem(Path.GetFileName(FileName)) With {.Tag = FileName})
         Next
     End Sub
@@ -51,9 +55,12 @@ Public Class ExplorerForm
 
     Private Sub List_ItemDrag(ByVal sender As Object, ByVal e As ItemDragEventArgs) Handles List.ItemDrag
         Dim Files As New List(Of String)
-        For Each Item As ListViewItem In List.SelectedItems
+        For Each Item As ListViewItem In List.CheckedItems
             If File.Exists(CStr(Item.Tag)) Then Files.Add(CStr(Item.Tag))
         Next
+        If Files.Count = 0 AndAlso File.Exists(CStr(CType(e.Item, ListViewItem).Tag)) Then
+            Files.Add(CStr(CType(e.Item, ListViewItem).Tag))
+        End If
         If Files.Count > 0 Then
             List.DoDragDrop(New DataObject(DataFormats.FileDrop, Files.ToArray()), DragDropEffects.Copy Or DragDropEffects.Move)
         End If
