@@ -470,14 +470,13 @@ ErrHand:
 
         'TopPageの計算
         Select Case TopPicNo
-            ' Photo number to page. For example, 25 gives 25 \ 10 + 1 = 3. The exact last number
-            ' maps to LimitPageNo.
+            ' Photo number to page. For example, 25 gives (25 - 1) \ 10 + 1 = 3, and 20 gives 2.
             Case Is < 10
                 TopPage = 1
             Case LimitPageNo * 10
                 TopPage = LimitPageNo
             Case Else
-                TopPage = TopPicNo \ 10 + 1
+                TopPage = (TopPicNo - 1) \ 10 + 1
         End Select
 
         '最終ページの計算
@@ -487,7 +486,7 @@ ErrHand:
             Case LimitPageNo * 10
                 EndPage = LimitPageNo
             Case Else
-                EndPage = EndPicNo \ 10 + 1
+                EndPage = (EndPicNo - 1) \ 10 + 1
         End Select
 
         Exit Sub
