@@ -519,6 +519,9 @@ ErrorTrap:
                 dlg.StartPosition = FormStartPosition.Manual
                 dlg.Location = New Point(200, 10)
                 dlg.Size = New Size(600, 700)
+                ' Mono's PrintDialog leaves its printer controller on the document, which would send
+                ' the preview to the printer; with none set, the preview uses its own.
+                pd.PrintController = Nothing
                 dlg.Document = pd
                 Application.DoEvents()
                 dlg.ShowDialog()
