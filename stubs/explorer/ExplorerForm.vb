@@ -16,10 +16,28 @@ Public Class ExplorerForm
     Public Shared Sub Main(ByVal Args() As String)
         Dim Folder As String = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)
         If Args.Length > 0 AndAlso Args(0).StartsWith("/n,") Then
-            Folder = Args(0).Substring(3)
+            Folder = Rejoin(Args(0).Substring(3))
         End If
         Application.Run(New ExplorerForm(Folder))
     End Sub
+
+    ''' <summary>
+    ''' Mono splits the arguments of Process.Start as a shell does, so a "\" separator in the folder
+    ''' is lost ("...\Temp" arrives as "...Temp"): the folder is found again by splitting each missing
+    ''' part of the path into a folder that exists and the rest.
+    ''' </summary>
+    Private Shared Function Rejoin(ByVal Folder As String) As String
+        Folder = Path.GetFullPath(Folder)
+        If Directory.Exists(Folder) OrElse Path.GetDirectoryName(Folder) Is Nothing Then Return Folder
+        Dim Parent As String = Rejoin(Path.GetDirectoryName(Folder))
+        Dim Name As String = Path.GetFileName(Folder)
+        For Cut As Integer = 1 To Name.Length - 1
+            If Directory.Exists(Path.Combine(Parent, Name.Substring(0, Cut))) Then
+                Return Rejoin(Path.Combine(Parent, Name.Substring(0, Cut), Name.Substring(Cut)))
+            End If
+        Next
+        Return Path.Combine(Parent, Name)
+    End Function
 
     Public Sub New(ByVal Folder As String)
         List.Dock = DockStyle.Fill
