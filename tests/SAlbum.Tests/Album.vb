@@ -32,6 +32,7 @@ Friend Module Album
     ''' <summary>Runs a test body, after clearing what earlier tests left, with the timer answering.</summary>
     Public Sub OnUi(ByVal Body As Action)
         Reset()
+        Environment.CurrentDirectory = AppDir
         Dim Invoker As New Control()
         Invoker.CreateControl()
         Dim Poster As New TickPoster With {.Owner = Invoker}
@@ -110,10 +111,10 @@ Friend Module Album
         Return Found
     End Function
 
-    ''' <summary>A step that waits for an open form of this type and then acts on it.</summary>
-    Public Function OnForm(Of T As Form)(ByVal Act As Action(Of T)) As Func(Of Boolean)
+    ''' <summary>A step that waits for an open form of this type (and type name or title) and then acts on it.</summary>
+    Public Function OnForm(Of T As Form)(ByVal Act As Action(Of T), Optional ByVal Name As String = Nothing) As Func(Of Boolean)
         Return Function()
-                   Dim f As T = Application.OpenForms.OfType(Of T)().LastOrDefault()
+                   Dim f As T = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(o) Name Is Nothing OrElse o.GetType().Name = Name OrElse o.Text = Name)
                    If f Is Nothing OrElse Not f.Visible Then Return False
                    Act(f)
                    Return True
