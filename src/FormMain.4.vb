@@ -449,7 +449,7 @@ ErrorTrap:
             End If
             ' When the cut leaves a trailing NUL, CR or LF, the line is cut again one or two bytes
             ' shorter.
-            If sTmp.EndsWith(vbNullChar) Then
+            If sTmp.EndsWith(vbNullChar, StringComparison.Ordinal) Then
                 sTmp = En.GetString(bytes, 0, LineByteNo - 1)
             ElseIf sTmp.EndsWith(vbCr) Then
                 sTmp = En.GetString(bytes, 0, LineByteNo - 1)
@@ -464,7 +464,7 @@ ErrorTrap:
             '残り
             ChL = En.GetByteCount(sTmp)
             bytes = En.GetBytes(sTmp)
-            If sTmp.StartsWith(vbNullChar) Then
+            If sTmp.StartsWith(vbNullChar, StringComparison.Ordinal) Then
                 sTmp = En.GetString(bytes, 1, ChL - 1)
             ElseIf sTmp.StartsWith(vbCr) Then
                 sTmp = En.GetString(bytes, 2, ChL - 2)
