@@ -103,6 +103,7 @@ ErrorHandler:   ' エラー発生時の飛び先
         fc = New FormCategory
         fc.ShowDialog(Me)
         fc.Dispose()
+        FormTop_Activated(Me, EventArgs.Empty)
 
         Exit Sub
 ErrorHandler:   ' エラー発生時の飛び先
@@ -118,6 +119,7 @@ ErrorHandler:   ' エラー発生時の飛び先
         fr = New FormAlbum
         fr.ShowDialog(Me)
         fr.Dispose()
+        FormTop_Activated(Me, EventArgs.Empty)
 
         Exit Sub
 ErrorHandler:   ' エラー発生時の飛び先

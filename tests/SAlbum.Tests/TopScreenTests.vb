@@ -21,35 +21,41 @@ Public Class TopScreenTests
         OnUi(Sub()
                  Directory.CreateDirectory(Path.Combine(AppDir, "Picture"))
                  Dim Top As FormTop = OpenTop()
-                 Expect(OnForm(Of FormCategory)(Sub(f)
-                                                    f.TextCate.Text = "Family"
-                                                    f.BtnOK.PerformClick()
-                                                End Sub), "OK")
 
-                 Top.BtnCReg.PerformClick()
-                 Raise(Top, "OnActivated", EventArgs.Empty)
+                 ' Two in the same top screen: the tree is rebuilt as each dialog returns.
+                 For Each Name As String In {"Family", "Misc"}
+                     Expect(OnForm(Of FormCategory)(Sub(f)
+                                                        f.TextCate.Text = Name
+                                                        f.BtnOK.PerformClick()
+                                                    End Sub), "OK")
+                     Top.BtnCReg.PerformClick()
+                 Next
 
                  Assert.Equal(0, Pending())
-                 Assert.Contains("Family", Texts.Single())
+                 Assert.Contains("Family", Texts(0))
                  Assert.True(Directory.Exists(Path.Combine(AppDir, "Picture", "Family")))
-                 Assert.Equal("Family [0.0 MBytes]", Top.TView.Nodes(0).Text)
+                 Assert.Equal({"Family [0.0 MBytes]", "Misc [0.0 MBytes]"}, Top.TView.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).OrderBy(Function(t) t))
              End Sub)
     End Sub
 
     <Fact>
     Public Sub CreateAlbumMakesFolderWithViewer()
         OnUi(Sub()
-                 Directory.CreateDirectory(Path.Combine(AppDir, "Picture", "Trip"))
+                 Directory.CreateDirectory(Path.Combine(AppDir, "Picture"))
                  File.WriteAllText(Path.Combine(AppDir, "autorun.inf"), "[autorun]")
                  Dim Top As FormTop = OpenTop()
+                 Expect(OnForm(Of FormCategory)(Sub(f)
+                                                    f.TextCate.Text = "Trip"
+                                                    f.BtnOK.PerformClick()
+                                                End Sub), "OK")
+                 Top.BtnCReg.PerformClick()
+
                  Top.TView.SelectedNode = Top.TView.Nodes(0)
                  Expect(OnForm(Of FormAlbum)(Sub(f)
                                                  f.TextAlbum.Text = "Sea"
                                                  f.BtnOK.PerformClick()
                                              End Sub), "OK")
-
                  Top.BtnAReg.PerformClick()
-                 Raise(Top, "OnActivated", EventArgs.Empty)
 
                  Assert.Equal(0, Pending())
                  Assert.Equal({"autorun.inf", "Sviewer.exe"}, Directory.GetFiles(Path.Combine(AppDir, "Picture", "Trip", "Sea")).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
