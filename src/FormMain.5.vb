@@ -295,9 +295,10 @@ errorHandle:
         End If
 
         stc = New System.Diagnostics.StackTrace(True) 'すべての呼び出し元のスタック情報を取得
-        ' The method name seven frames up the call stack decides whether closing this form also
-        ' ends the application. The indices 7 and 14 assume a fixed depth of framework calls
-        ' between the message loop and this handler.
+        ' The method names up the call stack decide whether closing this form also ends the
+        ' application: a close from the window comes from the message loop's dispatch and ends it,
+        ' Close() from code (戻る) comes through SendMessage and does not. Windows shows this at
+        ' frame 7; Mono has WndProc there and the dispatch or SendMessage at frame 9.
         sf = stc.GetFrame(7)
 
         Select Case sf.GetMethod.Name
@@ -305,6 +306,8 @@ errorHandle:
                 Application.Exit()
             Case "SendMessage"
                 Exit Sub
+            Case "WndProc"
+                If stc.GetFrame(9).GetMethod.Name = "DispatchMessage" Then Application.Exit()
             Case "CallWindowProc"
                 If stc.FrameCount > 14 Then
                     sf = stc.GetFrame(14)

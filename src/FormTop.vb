@@ -287,9 +287,11 @@ ErrorHandler:   ' エラー発生時の飛び先
     End Sub
 
     ''' <summary>
-    ''' Decides whether closing this form ends the application by the method names found at fixed
-    ''' depths of the call stack. Those depths depend on the framework's message call chain, so
-    ''' other close paths leave the application running.
+    ''' Decides whether closing this form ends the application by the method names on the call
+    ''' stack: a close from the window (title-bar x, Alt+F4) comes from the message loop's dispatch
+    ''' and ends it; Close() from code (決定) comes through SendMessage and does not. Windows shows
+    ''' this at frame 7 (DispatchMessageW / SendMessage); Mono has WndProc there and the dispatch or
+    ''' SendMessage at frame 9.
     ''' </summary>
     Private Sub FormTop_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Dim stTrace As StackTrace
@@ -302,6 +304,8 @@ ErrorHandler:   ' エラー発生時の飛び先
             Case "DispatchMessageW"
                 Application.Exit()
             Case "SendMessage"
+            Case "WndProc"
+                If stTrace.GetFrame(9).GetMethod.Name = "DispatchMessage" Then Application.Exit()
             Case "CallWindowProc"
                 If stTrace.FrameCount > 14 Then
                     sfSubFrame = stTrace.GetFrame(14)

@@ -408,6 +408,19 @@ Public Class AlbumScreenTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub CloseFromTheWindowEndsTheProgram()
+        OnUi(Sub()
+                 Dim Main As FormMain = OpenAlbum()
+                 Assert.Single(Application.OpenForms.OfType(Of FormLaunch)())
+
+                 CloseFromWindowManager(Main)
+                 PumpUntil(Function() Application.OpenForms.Count = 0)
+
+                 Assert.Empty(Application.OpenForms)
+             End Sub)
+    End Sub
+
     ''' <summary>
     ''' A step that waits for the print preview to draw its pages, through the document's own
     ''' PrintPage handler, then hands on their count and closes the preview.

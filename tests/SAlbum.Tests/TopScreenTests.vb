@@ -64,6 +64,18 @@ Public Class TopScreenTests
     End Sub
 
     <Fact>
+    Public Sub CloseFromTheWindowEndsTheProgram()
+        OnUi(Sub()
+                 Dim Top As FormTop = OpenTop()
+
+                 CloseFromWindowManager(Top)
+                 PumpUntil(Function() Application.OpenForms.Count = 0)
+
+                 Assert.Empty(Application.OpenForms)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DeleteMovesAlbumAndCategoryToTrash()
         OnUi(Sub()
                  AddPhoto(1)
