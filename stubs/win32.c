@@ -6,8 +6,11 @@
  *     ([section] and key=value lines).
  *   SHFileOperationA with FO_DELETE: moves the named files or folders into the user's trash
  *     (~/.local/share/Trash).
- *   FindWindowA: there are no Explorer windows here, so it finds none (0).
- *   SetWindowPos: nothing to move; answers success.
+ *   FindWindowA: with Explorer's class ("CabinetWClass"), the newest top-level window on the X
+ *     display ($DISPLAY) whose process runs explorer.exe (the stand-in), found through the
+ *     X-Resource extension; 0 when there is none.
+ *   SetWindowPos: HWND_TOPMOST keeps the window above the others (_NET_WM_STATE_ABOVE through
+ *     the window manager) and raises it; position and size stay, as SWP_NOMOVE | SWP_NOSIZE say.
  * Paths arrive with "\" separators and are used with "/".
  */
 #include <errno.h>
@@ -18,6 +21,9 @@
 #include <strings.h>
 #include <sys/stat.h>
 #include <time.h>
+#include <X11/Xlib.h>
+#include <X11/Xatom.h>
+#include <X11/extensions/XRes.h>
 
 static void unix_path(const char *in, char *out, size_t size)
 {
@@ -251,15 +257,125 @@ int SHFileOperationA(SHFILEOPSTRUCTA *op)
     return result;
 }
 
-int FindWindowA(const char *class_name, const char *window_name)
+/* X errors (a window that is gone) only make the call fail; Xlib's own handler would exit. */
+static int ignore_x_error(Display *d, XErrorEvent *e)
 {
-    (void)class_name;
-    (void)window_name;
+    (void)d;
+    (void)e;
     return 0;
 }
 
+/* Does this process run explorer.exe? Its command line names the program among its arguments. */
+static int runs_explorer(pid_t pid)
+{
+    char path[64], cmdline[4096];
+    const char *arg, *base;
+    size_t n;
+    FILE *f;
+
+    snprintf(path, sizeof path, "/proc/%d/cmdline", (int)pid);
+    f = fopen(path, "rb");
+    if (!f)
+        return 0;
+    n = fread(cmdline, 1, sizeof cmdline - 1, f);
+    fclose(f);
+    cmdline[n] = '\0';
+    for (arg = cmdline; arg < cmdline + n; arg += strlen(arg) + 1) {
+        base = strrchr(arg, '/');
+        if (strcasecmp(base ? base + 1 : arg, "explorer.exe") == 0)
+            return 1;
+    }
+    return 0;
+}
+
+/* The process of the X client that made this window (X-Resource extension); 0 if unknown. */
+static pid_t window_pid(Display *d, Window w)
+{
+    XResClientIdSpec spec = { w, XRES_CLIENT_ID_PID_MASK };
+    XResClientIdValue *ids = NULL;
+    long n = 0, i;
+    pid_t pid = 0;
+
+    if (XResQueryClientIds(d, 1, &spec, &n, &ids) != Success)
+        return 0;
+    for (i = 0; i < n && pid <= 0; i++)
+        pid = XResGetClientPid(&ids[i]);
+    XResClientIdsDestroy(n, ids);
+    return pid > 0 ? pid : 0;
+}
+
+int FindWindowA(const char *class_name, const char *window_name)
+{
+    Display *d;
+    Window root, parent, *wins = NULL, found = 0;
+    unsigned int count = 0, i;
+    int (*old)(Display *, XErrorEvent *);
+    int event_base, error_base, format, listed;
+    unsigned long n = 0, left;
+    unsigned char *data = NULL;
+    Atom type;
+    XWindowAttributes attr;
+
+    (void)window_name;
+    if (!class_name || strcasecmp(class_name, "CabinetWClass") != 0 || !(d = XOpenDisplay(NULL)))
+        return 0;
+    old = XSetErrorHandler(ignore_x_error);
+    if (XResQueryExtension(d, &event_base, &error_base)) {
+        /* The window manager's client list, oldest first; without one, the root's children. */
+        root = DefaultRootWindow(d);
+        listed = XGetWindowProperty(d, root, XInternAtom(d, "_NET_CLIENT_LIST", False), 0, 65536,
+                                    False, XA_WINDOW, &type, &format, &n, &left, &data) == Success &&
+                 type == XA_WINDOW && n > 0;
+        if (listed) {
+            wins = (Window *)data;
+            count = n;
+        } else if (!XQueryTree(d, root, &root, &parent, &wins, &count))
+            count = 0;
+        for (i = 0; i < count; i++)
+            if (XGetWindowAttributes(d, wins[i], &attr) && attr.map_state == IsViewable &&
+                runs_explorer(window_pid(d, wins[i])))
+                found = wins[i];
+        if (data)
+            XFree(data);
+        else if (wins)
+            XFree(wins);
+    }
+    XSync(d, False);
+    XSetErrorHandler(old);
+    XCloseDisplay(d);
+    return (int)found;
+}
+
+#define HWND_TOPMOST (-1)
+
 int SetWindowPos(int hwnd, int insert_after, int x, int y, int cx, int cy, int flags)
 {
-    (void)hwnd; (void)insert_after; (void)x; (void)y; (void)cx; (void)cy; (void)flags;
-    return 1;
+    Display *d;
+    XEvent ev;
+    XWindowAttributes attr;
+    int (*old)(Display *, XErrorEvent *);
+    int ok;
+
+    (void)x; (void)y; (void)cx; (void)cy; (void)flags;
+    if (insert_after != HWND_TOPMOST || !(d = XOpenDisplay(NULL)))
+        return 0;
+    old = XSetErrorHandler(ignore_x_error);
+    ok = XGetWindowAttributes(d, (Window)hwnd, &attr);
+    if (ok) {
+        /* EWMH: ask the window manager to add the "above" state, then raise the window. */
+        memset(&ev, 0, sizeof ev);
+        ev.xclient.type = ClientMessage;
+        ev.xclient.window = (Window)hwnd;
+        ev.xclient.message_type = XInternAtom(d, "_NET_WM_STATE", False);
+        ev.xclient.format = 32;
+        ev.xclient.data.l[0] = 1; /* _NET_WM_STATE_ADD */
+        ev.xclient.data.l[1] = XInternAtom(d, "_NET_WM_STATE_ABOVE", False);
+        ev.xclient.data.l[3] = 1; /* asked by an application */
+        XSendEvent(d, DefaultRootWindow(d), False, SubstructureRedirectMask | SubstructureNotifyMask, &ev);
+        XRaiseWindow(d, (Window)hwnd);
+    }
+    XSync(d, False);
+    XSetErrorHandler(old);
+    XCloseDisplay(d);
+    return ok != 0;
 }

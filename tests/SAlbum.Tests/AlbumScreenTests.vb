@@ -355,13 +355,22 @@ Public Class AlbumScreenTests
     End Sub
 
     <Fact>
-    Public Sub ExplorerButtonStartsExplorerOnMyComputer()
+    Public Sub ExplorerButtonStartsExplorerOnMyComputerKeptInFront()
         OnUi(Sub()
                  Dim Main As FormMain = OpenAlbum()
+                 Dim Home As String = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)
                  Main.CheckB.Checked = True
 
                  Main.BtnExp.PerformClick()
+                 PumpUntil(Function() ManagedWindows("_NET_WM_STATE_ABOVE").Any())
+                 Assert.Equal({Home}, ManagedWindows("_NET_WM_STATE_ABOVE"))
+                 Assert.Single(Started("explorer.exe", "::{20D04FE0-3AEA-1069-A2D8-08002B30309D}"))
 
+                 Main.CheckB.Checked = False
+                 Main.BtnExp.PerformClick()
+                 PumpUntil(Function() ManagedWindows().Contains(Home))
+                 Assert.Contains(Home, ManagedWindows())
+                 Assert.Empty(ManagedWindows("_NET_WM_STATE_ABOVE"))
                  Assert.Single(Started("explorer.exe", "::{20D04FE0-3AEA-1069-A2D8-08002B30309D}"))
                  Assert.Empty(Texts)
              End Sub)
