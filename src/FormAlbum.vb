@@ -89,6 +89,7 @@ e0:
         'アルバム名文字数制限のメッセージ
         If GetByteNo(TextAlbum.Text) > 40 Then
             MsgBox("文字数が40byteを超えています。", MsgBoxStyle.Exclamation, "文字数エラー")
+            Exit Sub
         End If
 
         '入力文字制限

@@ -57,6 +57,7 @@ e0:
         'カテゴリー名文字数制限のメッセージ
         If GetByteNo(TextCate.Text) > 40 Then
             MsgBox("文字数が40byteを超えています。", MsgBoxStyle.Exclamation, "文字数エラー")
+            Exit Sub
         End If
 
         '入力文字制限

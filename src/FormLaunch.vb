@@ -20,8 +20,8 @@ Public Class FormLaunch
 
     Private Sub FormLaunch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Opens the top screen as soon as the hidden launcher loads, through the button's click
-        ' handler.
-        BtnTop.PerformClick()
+        ' handler, called directly so that it does not depend on the button being selectable yet.
+        BtnTop_Click(BtnTop, EventArgs.Empty)
     End Sub
 
     Private Sub BtnTop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTop.Click

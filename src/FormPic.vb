@@ -64,16 +64,20 @@ ErrorHandler:
 
         PicGr = Pic.CreateGraphics
         ' A blank bitmap the size of Pic is made and drawn on, so the scaled photo is shown
-        ' through Pic.Image.
+        ' through Pic.Image. The image and the Graphics it replaces are released.
+        If Not Pic.Image Is Nothing Then Pic.Image.Dispose()
         Pic.Image = New Bitmap(Pic.Size.Width, Pic.Size.Height)
+        PicGr.Dispose()
         PicGr = Graphics.FromImage(Pic.Image)
 
         picB = New Bitmap(Path.GetFullPath(TargetPic))
 
         Dim fs As Object
         fs = New FileStream(TargetPic, FileMode.Open, FileAccess.Read)
-        PicWidth = Image.FromStream(fs).Width
-        PicHeight = Image.FromStream(fs).Height
+        Dim Probe As Image = Image.FromStream(fs)
+        PicWidth = Probe.Width
+        PicHeight = Probe.Height
+        Probe.Dispose()
         fs.Close()
 
         ' A square photo counts as not portrait, so page setup offers landscape for it.
@@ -84,9 +88,9 @@ ErrorHandler:
         BoxHeight = Pic.Height
 
         ' A photo smaller than the box in both directions is centred at its own size. Otherwise it
-        ' is scaled down: the width rule runs first, and the height rule, when it applies,
-        ' overwrites its results. Example: box 800x575, photo 1200x400 gives RWidth about 66.7, so
-        ' 800x267 drawn at Y 154.
+        ' is scaled down: the width rule runs first, and the height rule, when the height still
+        ' does not fit, overwrites its results. Example: box 800x575, photo 1200x400 gives RWidth
+        ' about 66.7, so 800x267 drawn at Y 154.
         If PicWidth < BoxWidth And PicHeight < BoxHeight Then
             NowX = (BoxWidth - PicWidth) / 2
             NowY = (BoxHeight - PicHeight) / 2
@@ -100,7 +104,7 @@ ErrorHandler:
                 NowX = 0
                 NowY = (BoxHeight - NowHeight) / 2
             End If
-            If PicHeight > BoxHeight Then
+            If PicHeight > BoxHeight And (PicWidth <= BoxWidth Or NowHeight > BoxHeight) Then
                 RHeight = ((BoxHeight * 100) / PicHeight)
                 NowHeight = BoxHeight
                 NowWidth = PicWidth * RHeight / 100
@@ -238,6 +242,7 @@ ErrorHandler:
         dialog.Size = New Size(600, 700)
         dialog.Document = PrintDocument1
         dialog.ShowDialog()
+        dialog.Dispose()
 
         Exit Sub
 
@@ -285,8 +290,10 @@ ErrorHandler:
 
         Dim fs As Object
         fs = New FileStream(NowPicName, FileMode.Open, FileAccess.Read)
-        PicWidth = Image.FromStream(fs).Width
-        PicHeight = Image.FromStream(fs).Height
+        Dim Probe As Image = Image.FromStream(fs)
+        PicWidth = Probe.Width
+        PicHeight = Probe.Height
+        Probe.Dispose()
         fs.Close()
 
         PrtWidth = e.MarginBounds.Width
@@ -302,14 +309,14 @@ ErrorHandler:
             DrawWidth = PicWidth
             DrawHeight = PicHeight
         Else
-            ' A landscape photo is scaled to the margin width and a portrait or square one to the
-            ' margin height. Example: margins 650x900, photo 3000x2000 gives RWidth about 21.7,
-            ' drawn 650x433 and centred at Y 234 inside the margins.
-            If PicWidth > PicHeight Then
+            ' A photo wider in proportion than the margins is scaled to the margin width, any other
+            ' to the margin height. Example: margins 650x900, photo 3000x2000 gives RWidth about
+            ' 21.7, drawn 650x433 and centred at Y 234 inside the margins.
+            If PicWidth * PrtHeight > PicHeight * PrtWidth Then
                 RWidth = (PrtWidth * 100 / PicWidth)
                 DrawWidth = PicWidth * RWidth / 100
                 DrawHeight = PicHeight * RWidth / 100
-            ElseIf PicWidth <= PicHeight Then
+            ElseIf PicWidth * PrtHeight <= PicHeight * PrtWidth Then
                 RHeight = (PrtHeight * 100 / PicHeight)
                 DrawHeight = PicHeight * RHeight / 100
                 DrawWidth = PicWidth * RHeight / 100

@@ -90,9 +90,10 @@ Module Tool
             .fFlags = flags
             .fAnyOperationsAborted = True
         End With
-        ' Shell failures come back in ret rather than as exceptions, so HandleError is not reached
-        ' for them.
+        ' Shell failures come back in ret rather than as exceptions, so they are raised here for
+        ' HandleError to report.
         ret = SHFileOperation(SFO)
+        If ret <> 0 Then Err.Raise(ret)
         Exit Sub
 
 errHandle:

@@ -131,20 +131,20 @@ Public Class TopScreenTests
                      Box.Text = ""
                      Assert.False(OK.Enabled)
 
-                     Expect("OK", "OK", "OK", "Cancel")
+                     Expect("OK", "OK", "OK")
                      For Each Name As String In {"a:b", If(Box Is Category.TextCate, "Trip", "Beach"), New String("あ"c, 21)}
                          Box.Text = Name
                          OK.PerformClick()
                      Next
                  Next
 
-                 Assert.Equal(8, Texts.Count)
+                 Assert.Equal(6, Texts.Count)
                  Assert.StartsWith("許可されていない文字", Texts(0))
                  Assert.Equal("同じカテゴリー名は使用できません。", Texts(1))
                  Assert.Equal("文字数が40byteを超えています。", Texts(2))
-                 Assert.StartsWith("許可されていない文字", Texts(4))
-                 Assert.Equal("同じアルバム名は使用できません。", Texts(5))
-                 Assert.Equal("文字数が40byteを超えています。", Texts(6))
+                 Assert.StartsWith("許可されていない文字", Texts(3))
+                 Assert.Equal("同じアルバム名は使用できません。", Texts(4))
+                 Assert.Equal("文字数が40byteを超えています。", Texts(5))
                  Assert.Equal({"Trip"}, Directory.GetDirectories(Path.Combine(AppDir, "Picture")).Select(Function(d) Path.GetFileName(d)))
                  Assert.Equal({"Beach"}, Directory.GetDirectories(Path.Combine(AppDir, "Picture", "Trip")).Select(Function(d) Path.GetFileName(d)))
              End Sub)
