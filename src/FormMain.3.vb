@@ -389,8 +389,11 @@ ErrHand:
                         If File.Exists(f) Then
                             File.Copy(f, tFile, True)
                         End If
+                        ' A side without a comment leaves none on the other side either.
                         If File.Exists(tFileComment) Then
                             File.Copy(tFileComment, p3File, True)
+                        ElseIf File.Exists(p3File) Then
+                            File.Delete(p3File)
                         End If
 
                         If File.Exists(rep1) Then
@@ -398,16 +401,18 @@ ErrHand:
                         End If
                         If File.Exists(rep3) Then
                             File.Copy(rep3, tFileComment, True)
+                        ElseIf File.Exists(tFileComment) Then
+                            File.Delete(tFileComment)
                         End If
                     End If
                 End If
             End If
         End If
 
-        ' The target slot is redrawn. The comment is refreshed only if a comment file now exists
-        ' there.
+        ' The target slot is redrawn. Its comment box is refreshed when a comment file now exists
+        ' there, or when it showed the comment of a photo that was there before.
         PicView(Val(Path.GetFileNameWithoutExtension(tFile)))
-        If File.Exists(p3File) Then
+        If File.Exists(p3File) Or tPic Then
             CommentView(Val(Path.GetFileNameWithoutExtension(tFile)))
         End If
 

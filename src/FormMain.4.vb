@@ -44,6 +44,7 @@ Partial Public Class FormMain
 
         '写真がない場合は表示を消す
         If File.Exists(FilePath) = False Then
+            If Not PicArray(PicIndex).Image Is Nothing Then PicArray(PicIndex).Image.Dispose()
             PicArray(PicIndex).Image = Nothing
             EtextBoxArray(PicIndex).Text = ""
             Exit Sub
@@ -51,8 +52,10 @@ Partial Public Class FormMain
 
         g = PicArray(PicIndex).CreateGraphics
         'ピクチャーの作成
+        If Not PicArray(PicIndex).Image Is Nothing Then PicArray(PicIndex).Image.Dispose()
         PicArray(PicIndex).Image = New System.Drawing.Bitmap(PicArray(PicIndex).Size.Width, PicArray(PicIndex).Size.Height)
         '実Gの作成
+        g.Dispose()
         g = Graphics.FromImage(PicArray(PicIndex).Image)
 
         Bmpg = New System.Drawing.Bitmap(Path.GetFullPath(FilePath))
@@ -135,8 +138,10 @@ Partial Public Class FormMain
         '写真の大きさ情報がない時、写真自体から取得
         If sReadPic(2).Length = 0 Or sReadPic(3).Length = 0 Then
             Dim fs As New FileStream(FilePath, FileMode.Open, FileAccess.Read)
-            sReadPic(2) = Image.FromStream(fs).Width
-            sReadPic(3) = Image.FromStream(fs).Height
+            Dim Probe As Image = Image.FromStream(fs)
+            sReadPic(2) = Probe.Width
+            sReadPic(3) = Probe.Height
+            Probe.Dispose()
             fs.Close()
         End If
 
@@ -162,9 +167,10 @@ Partial Public Class FormMain
                 NewWidth = 0
                 NewHeight = (ImageHeight - Height) / 2
             End If
-            ' This check uses the original height and overrides the width step. For 300*600 in
-            ' 200*150, the width step gives 200*400, then this gives 75*150 at x=62.
-            If sReadPic(3) > ImageHeight Then '短辺が領域より大きい時
+            ' When the height still does not fit after the width step, this check starts again from
+            ' the original size and overrides it. For 300*600 in 200*150, the width step gives
+            ' 200*400, then this gives 75*150 at x=62.
+            If sReadPic(3) > ImageHeight And (sReadPic(2) <= ImageWidth Or Height > ImageHeight) Then '短辺が領域より大きい時
                 Ratio = CSng((ImageHeight * 100) / sReadPic(3))
                 Height = ImageHeight
                 Width = sReadPic(2) * Ratio / 100
@@ -313,16 +319,19 @@ ErrorTrap:
             Fnt = New Font("ＭＳ ゴシック", 8)
 
             'read photo
-            Dim fs As New FileStream(PicName, FileMode.Open)
+            Dim fs As New FileStream(PicName, FileMode.Open, FileAccess.Read)
+            If Not Me.PicP.Image Is Nothing Then Me.PicP.Image.Dispose()
             Me.PicP.Image = Image.FromStream(fs)
-            PicWidth = Image.FromStream(fs).Width
-            PicHeight = Image.FromStream(fs).Height
+            PicWidth = Me.PicP.Image.Width
+            PicHeight = Me.PicP.Image.Height
             fs.Close()
 
-            ' The photo is first fitted into PicP's bitmap. That bitmap is then drawn into the
-            ' 200*150 page cell.
+            ' The photo is first fitted into PicP's bitmap. Its part of that bitmap is then drawn
+            ' into the 200*150 page cell.
             g2 = Me.PicP.CreateGraphics
+            Me.PicP.Image.Dispose()
             Me.PicP.Image = New System.Drawing.Bitmap(Me.PicP.Size.Width, Me.PicP.Size.Height)
+            g2.Dispose()
             g2 = Graphics.FromImage(Me.PicP.Image)
 
             Bmpg = New System.Drawing.Bitmap(Path.GetFullPath(PicName))
@@ -350,7 +359,7 @@ ErrorTrap:
                     NewWidth = 0
                     NewHeight = (ImageHeightP - Height) / 2
                 End If
-                If PicHeight > ImageHeightP Then '短辺が領域より大きい時
+                If PicHeight > ImageHeightP And (PicWidth <= ImageWidthP Or Height > ImageHeightP) Then '短辺が領域より大きい時
                     Ratio = CSng((ImageHeightP * 100) / PicHeight)
                     Height = ImageHeightP
                     Width = PicWidth * Ratio / 100
@@ -362,24 +371,28 @@ ErrorTrap:
 
             'Graphicsオブジェクトに描画をしてからデータを移す
             g2.DrawImage(Bmpg, NewWidth, NewHeight, Width, Height)
+            Dim Fitted As New Rectangle(NewWidth, NewHeight, Width, Height)
 
+            ' The fitted photo keeps its size in the cell unless it is larger, and is centred there.
+            NewWidth = (ImageWidth - Width) / 2 + Add1
+            NewHeight = (ImageHeight - Height) / 2 + Add2
             If Width > ImageWidth Then
-                Width = ImageWidth
                 Ratio = CSng((ImageWidth * 100) / Width)
+                Width = ImageWidth
                 Height = Height * Ratio / 100
                 NewWidth = 0 + Add1
                 NewHeight = (ImageHeight - Height) / 2 + Add2
             End If
 
             If Height > ImageHeight Then
-                Height = ImageHeight
                 Ratio = CSng((ImageHeight * 100) / Height)
+                Height = ImageHeight
                 Width = Width * Ratio / 100
                 NewWidth = (ImageWidth - Width) / 2 + Add1
                 NewHeight = 0 + Add2
                 Turn = True
             End If
-            g.DrawImage(Me.PicP.Image, NewWidth, NewHeight, Width, Height)
+            g.DrawImage(Me.PicP.Image, New Rectangle(NewWidth, NewHeight, Width, Height), Fitted, GraphicsUnit.Pixel)
 
             Bmpg.Dispose()
             g2.Dispose()
@@ -780,9 +793,9 @@ ErrorTrap:
             sFileDelete(Me, DropPath)
             PicView(DelNo)
 
-            ' The caption path is rebuilt from the number, so it is deleted together with its
-            ' picture.
-            CommentPath = AlbumPath & "\" & Format(DelNo, "000") & "C.txt"
+            ' The caption path is rebuilt from the number in the picture's own folder, so it is
+            ' deleted together with its picture.
+            CommentPath = Path.GetDirectoryName(DropPath) & "\" & Format(DelNo, "000") & "C.txt"
             If File.Exists(CommentPath) Then
                 sFileDelete(Me, CommentPath)
                 CommentView(DelNo)

@@ -40,7 +40,8 @@ Partial Public Class FormMain
             ' using a number or counting as progress.
             If Path.GetExtension(strFile) = ".jpg" Then
                 CopyPath = Tool.AlbumPath & "\" & Format(PNo, "000") & "P.jpg"
-                FileCopy(strFile, CopyPath)
+                ' Nothing is copied past photo 100, so a full album only shows the message.
+                If PNo <= 100 Then FileCopy(strFile, CopyPath)
                 Select Case PNo
                     ' Page n holds photos 10n-9 to 10n, so page 2 shows 11 to 20. Only photos
                     ' landing on the visible page are drawn now.
@@ -71,7 +72,10 @@ Partial Public Class FormMain
 
 
 ErrorHandle:
+        ' A failed copy also closes the progress window and counts what was copied.
+        If Not pform Is Nothing Then pform.Close()
         Tool.HandleError("アルバム-アルバムへドロップ")
+        GetPicNo()
 
     End Sub
 
@@ -334,7 +338,7 @@ ErrorHandle:
 
     Private Sub BtnSlide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSlide.Click
 
-        On Error Resume Next
+        On Error GoTo ErrorHandle
         Dim Exe As String = Tool.AlbumPath & "\" & "SViewer.exe"
 
         ' The viewer is copied into the album folder once, with autorun.inf if it exists.
@@ -353,6 +357,9 @@ ErrorHandle:
         ' The path is quoted so spaces in it survive the command line.
         Shell("""" & Exe & """", AppWinStyle.NormalFocus)
 
+        Exit Sub
+ErrorHandle:
+        Tool.HandleError("アルバム-スライドショー")
     End Sub
 
 End Class

@@ -143,6 +143,20 @@ Friend Module Album
         If Comment IsNot Nothing Then File.WriteAllText(Path.Combine(AlbumDir, Format(No, "000") & "C.txt"), Comment)
     End Sub
 
+    ''' <summary>A blue JPEG with a red left tenth, outside the program's folder, for shapes data/ lacks.</summary>
+    Public Function DrawnPhoto(ByVal Name As String, ByVal Width As Integer, ByVal Height As Integer) As String
+        Dim FilePath As String = Path.Combine(Path.GetTempPath(), "salbum-tests", Name)
+        Directory.CreateDirectory(Path.GetDirectoryName(FilePath))
+        Using Photo As New Bitmap(Width, Height)
+            Using g As Graphics = Graphics.FromImage(Photo)
+                g.Clear(Color.Blue)
+                g.FillRectangle(Brushes.Red, 0, 0, Width \ 10, Height)
+            End Using
+            Photo.Save(FilePath, Imaging.ImageFormat.Jpeg)
+        End Using
+        Return FilePath
+    End Function
+
     ''' <summary>Starts the program as FormLaunch.Main does and returns its top screen.</summary>
     Public Function OpenTop() As FormTop
         Dim Launcher As New FormLaunch()

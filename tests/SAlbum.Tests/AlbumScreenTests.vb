@@ -105,6 +105,7 @@ Public Class AlbumScreenTests
                  AddPhoto(23, "small.jpg")
                  AddPhoto(30, "tall.jpg")
                  AddPhoto(24, "exif.jpg")
+                 AddPhoto(25, DrawnPhoto("slight.jpg", 240, 160))
                  Dim Main As FormMain = OpenAlbum()
 
                  ' The small photo is centred at its own size, the others scaled down into the box.
@@ -120,6 +121,10 @@ Public Class AlbumScreenTests
                  Dim LeftRight As Boolean = Wide.GetPixel(1, Wide.Height \ 2).A <> 0 AndAlso Wide.GetPixel(Wide.Width - 2, Wide.Height \ 2).A <> 0
                  Dim TopBottom As Boolean = Wide.GetPixel(Wide.Width \ 2, 1).A <> 0 AndAlso Wide.GetPixel(Wide.Width \ 2, Wide.Height - 2).A <> 0
                  Assert.True(LeftRight OrElse TopBottom)
+                 ' Wider in proportion than the box and a little larger: the width decides.
+                 Dim Slight As Bitmap = CType(Main.Pic5.Image, Bitmap)
+                 Assert.NotEqual(0, Slight.GetPixel(1, Slight.Height \ 2).A)
+                 Assert.Equal(0, Slight.GetPixel(Slight.Width \ 2, 1).A)
 
                  File.Delete(PhotoFile(24))
                  CallPrivate(Main, "PicView", 24)
@@ -149,17 +154,33 @@ Public Class AlbumScreenTests
     End Sub
 
     <Fact>
-    Public Sub ImportStopsAtTheHundredthPhoto()
+    Public Sub ImportStopsAtTheHundredthPhotoOrAFailedCopy()
         OnUi(Sub()
                  AddPhoto(98)
                  Dim Main As FormMain = OpenAlbum()
-                 Expect("OK")
+                 Expect("OK", "OK")
 
                  DropFiles(Main.PanelIn, OutsideFile("a.jpg"), OutsideFile("b.jpg"), OutsideFile("c.jpg"))
+                 DropFiles(Main.PanelIn, OutsideFile("d.jpg"))
 
                  Assert.True(File.Exists(PhotoFile(100)))
                  Assert.False(File.Exists(PhotoFile(101)))
-                 Assert.StartsWith("画像数が100枚に達しました。", Texts.Single())
+                 Assert.Equal(2, Texts.Count)
+                 Assert.All(Texts, Sub(t) Assert.StartsWith("画像数が100枚に達しました。", t))
+
+                 ' A copy that fails (the second file is gone since it was dragged) is reported, and
+                 ' the progress window closes.
+                 For n As Integer = 1 To 100
+                     File.Delete(PhotoFile(n))
+                 Next
+                 AddPhoto(1)
+                 CallPrivate(Main, "GetPicNo")
+                 Expect("OK")
+                 DropFiles(Main.PanelIn, OutsideFile("a.jpg"), Path.Combine(Path.GetDirectoryName(OutsideFile("a.jpg")), "gone.jpg"))
+                 Assert.Equal(3, Texts.Count)
+                 Assert.Contains("アルバム-アルバムへドロップ", Texts(2))
+                 Assert.Empty(Application.OpenForms.OfType(Of ProgressForm)())
+                 Assert.Equal(2, GetPrivate(Main, "EndPicNo"))
              End Sub)
     End Sub
 
@@ -189,6 +210,7 @@ Public Class AlbumScreenTests
                  DropFiles(Main.Pic3, OutsideFile("x.jpg", "tall.jpg"))
                  Assert.True(SameFile(DataFile("tall.jpg"), PhotoFile(3)))
                  Assert.False(File.Exists(CommentFile(3)))
+                 Assert.Equal("", Main.TextComment3.Text)
 
                  ' One from the temp store moves back in; the one it displaces goes to the temp store.
                  Dim Stored As String = Path.Combine(AppDir, "Temp", Format(Date.Today, "yyyyMMdd") & "_001")
@@ -200,6 +222,12 @@ Public Class AlbumScreenTests
                  Dim Displaced As String = Path.Combine(AppDir, "Temp", Format(Date.Today, "yyyyMMdd") & "_002")
                  Assert.True(SameFile(DataFile("exif.jpg"), Displaced & ".jpg"))
                  Assert.Equal("one", File.ReadAllText(Displaced & ".txt"))
+
+                 ' A swap with a photo that has no comment moves the only comment across.
+                 DropFiles(Main.Pic3, AlbumPath & "\002P.jpg")
+                 Assert.Equal("stored", File.ReadAllText(CommentFile(3)))
+                 Assert.False(File.Exists(CommentFile(2)))
+                 Assert.Equal("", Main.TextComment2.Text)
              End Sub)
     End Sub
 
@@ -291,10 +319,18 @@ Public Class AlbumScreenTests
     Public Sub TrashDeletesAlbumPhotoWithComment()
         OnUi(Sub()
                  AddPhoto(6, "exif.jpg", "six")
+                 Dim Other As String = Path.Combine(AppDir, "Picture", "Trip", "Other")
+                 Directory.CreateDirectory(Other)
+                 File.Copy(DataFile("small.jpg"), Path.Combine(Other, "006P.jpg"))
+                 File.WriteAllText(Path.Combine(Other, "006C.txt"), "other")
                  Dim Main As FormMain = OpenAlbum()
                  Expect("OK")
 
                  DropFiles(Main.PanelTrush, OutsideFile("a.jpg"))
+                 ' A photo of another album goes with its own comment.
+                 DropFiles(Main.PanelTrush, Path.Combine(Other, "006P.jpg"))
+                 Assert.Empty(Directory.GetFiles(Other))
+                 Assert.Equal("six", File.ReadAllText(CommentFile(6)))
                  DropFiles(Main.PanelTrush, AlbumPath & "\006P.jpg")
 
                  Assert.Equal("アルバム以外からの画像は許可されません。", Texts.Single())
@@ -309,7 +345,7 @@ Public Class AlbumScreenTests
     <Fact>
     Public Sub EnlargeShowsPhotoSizesAndPrintPreview()
         OnUi(Sub()
-                 AddPhoto(1)
+                 AddPhoto(1, DrawnPhoto("photo.jpg", 1500, 1000))
                  Dim Main As FormMain = OpenAlbum()
                  Dim Home As Integer = Main.BigB1.Left
 
@@ -318,23 +354,32 @@ Public Class AlbumScreenTests
                  Assert.True(Main.BigB1.Left > Home + 20)
                  Main.BigB1.PerformClick()
                  Dim Pic As FormPic = Application.OpenForms.OfType(Of FormPic)().Single()
+                 ' Wider in proportion than the box: it fills the width and leaves bands above and below.
                  Dim Fitted As Bitmap = CType(Pic.Pic.Image, Bitmap)
-                 Assert.NotEqual(New Size(640, 480), Fitted.Size)
-                 Assert.NotEqual(0, Fitted.GetPixel(Fitted.Width \ 2, Fitted.Height \ 2).A)
+                 Assert.NotEqual(New Size(1500, 1000), Fitted.Size)
+                 Assert.NotEqual(0, Fitted.GetPixel(1, Fitted.Height \ 2).A)
+                 Assert.Equal(0, Fitted.GetPixel(Fitted.Width \ 2, 1).A)
                  Pic.CBox.Checked = False
-                 Assert.Equal(New Size(640, 480), Pic.Pic.Image.Size)
+                 Assert.Equal(New Size(1500, 1000), Pic.Pic.Image.Size)
                  Pic.CBox.Checked = True
-                 Assert.NotEqual(New Size(640, 480), Pic.Pic.Image.Size)
+                 Assert.NotEqual(New Size(1500, 1000), Pic.Pic.Image.Size)
 
                  Expect(OnForm(Of Form)(Sub(f) f.Close(), "Page Setup"))
                  Pic.BtnPageSet.PerformClick()
                  Assert.True(Pic.PrintDocument1.DefaultPageSettings.Landscape)
 
-                 Dim Pages As Integer = -1
-                 Expect(ClosePreview(Sub(n) Pages = n))
+                 Dim Margins As Rectangle
+                 AddHandler Pic.PrintDocument1.PrintPage, Sub(s, a) Margins = a.MarginBounds
+                 Dim Pages As Bitmap() = Nothing
+                 Expect(ClosePreview(Sub(p) Pages = p))
                  Pic.BtnPrint.PerformClick()
-                 Assert.Equal(1, Pages)
+                 Assert.Single(Pages)
                  Assert.Equal(0, Pending())
+                 ' The photo stays inside the landscape margins.
+                 Dim Page As Bitmap = Pages(0)
+                 Assert.NotEqual(Color.White.ToArgb(), Page.GetPixel(Margins.Left + 50, Margins.Top + 300).ToArgb())
+                 Assert.Equal(Color.White.ToArgb(), Page.GetPixel(Margins.Left + 50, Margins.Top - 3).ToArgb())
+                 Assert.Equal(Color.White.ToArgb(), Page.GetPixel(Margins.Left + 50, Margins.Bottom + 3).ToArgb())
              End Sub)
     End Sub
 
@@ -342,15 +387,33 @@ Public Class AlbumScreenTests
     Public Sub PrintPreviewsTheAlbumPageRange()
         OnUi(Sub()
                  AddPhoto(12, "exif.jpg", "comment")
+                 AddPhoto(13, "small.jpg")
+                 AddPhoto(14, DrawnPhoto("thin.jpg", 2000, 500))
+                 AddPhoto(15)
                  AddPhoto(35)
                  Dim Main As FormMain = OpenAlbum()
-                 Dim Pages As Integer = -1
-                 Expect(OnForm(Of Form)(Sub(f) Click(f, "OK"), "Print"), ClosePreview(Sub(n) Pages = n))
+                 Dim Pages As Bitmap() = Nothing
+                 Expect(OnForm(Of Form)(Sub(f) Click(f, "OK"), "Print"), ClosePreview(Sub(p) Pages = p))
 
-                 Main.BtnPset.PerformClick()
+                 ' Photo 15 is open in another program, which lets others read it.
+                 Using Held As New FileStream(PhotoFile(15), FileMode.Open, FileAccess.Read, FileShare.Read)
+                     Main.BtnPset.PerformClick()
+                 End Using
 
-                 Assert.Equal(3, Pages)
+                 Assert.Equal(3, Pages.Length)
                  Assert.Equal(0, Pending())
+                 Assert.Empty(Texts)
+                 ' Page 2 comes first. Its cells are 200*150 at x 65, y 115 + 200 * row. The small photo
+                 ' is centred at its own size, and the thin one keeps its shape, red left edge included:
+                 ' 200*50 in the middle.
+                 Dim Page As Bitmap = Pages(0)
+                 For Each Red As Color In {Page.GetPixel(165, 590), Page.GetPixel(70, 790)}
+                     Assert.True(Red.R > 200 AndAlso Red.G < 100)
+                 Next
+                 For Each Inside As Point In {New Point(260, 790), New Point(165, 768), New Point(165, 812)}
+                     Assert.NotEqual(Color.White.ToArgb(), Page.GetPixel(Inside.X, Inside.Y).ToArgb())
+                 Next
+                 Assert.Equal(Color.White.ToArgb(), Page.GetPixel(165, 760).ToArgb())
              End Sub)
     End Sub
 
@@ -432,15 +495,15 @@ Public Class AlbumScreenTests
 
     ''' <summary>
     ''' A step that waits for the print preview to draw its pages, through the document's own
-    ''' PrintPage handler, then hands on their count and closes the preview.
+    ''' PrintPage handler, then hands on copies of them and closes the preview.
     ''' </summary>
-    Private Shared Function ClosePreview(ByVal Count As Action(Of Integer)) As Func(Of Boolean)
+    Private Shared Function ClosePreview(ByVal Take As Action(Of Bitmap())) As Func(Of Boolean)
         Return Function()
                    Dim Preview As PrintPreviewDialog = Application.OpenForms.OfType(Of PrintPreviewDialog)().LastOrDefault()
                    If Preview Is Nothing Then Return False
                    Dim Pages As Array = CType(GetPrivate(Preview.PrintPreviewControl, "page_infos"), Array)
                    If Pages Is Nothing Then Return False
-                   Count(Pages.Length)
+                   Take(Pages.Cast(Of Drawing.Printing.PreviewPageInfo)().Select(Function(Info) New Bitmap(Info.Image)).ToArray())
                    Preview.Close()
                    Return True
                End Function
