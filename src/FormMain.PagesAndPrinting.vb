@@ -185,7 +185,6 @@ Partial Public Class FormMain
         ' the drop handlers move or delete the file.
         Bmpg.Dispose()
         g.Dispose()
-        Dim T0 As String = System.Environment.TickCount
 
         'Exif情報の表示
         sbDetail = New System.Text.StringBuilder()
@@ -688,7 +687,7 @@ ErrorTrap:
             hWnd = FindWindow(ClassName, Nothing)
             If hWnd = 0 Then Exit Sub
         End If
-        Ret = SetWindowPos(hWnd, -1, 0, 0, 0, 0, 3)
+        Ret = SetWindowPos(hWnd, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE)
 
         Exit Sub
 ErrorTrap:

@@ -9,14 +9,6 @@ Imports System.Runtime.InteropServices 'DLL（GetprivateProfileIntで必要）
 Partial Public Class FormMain
     Inherits System.Windows.Forms.Form
 
-    '<Out>  'コントロール配列（Textコメント）
-    '<Out>  'コントロール配列（TextExifデータ）
-
-    '<Out>  'コントロール配列（Pic写真）
-    '<Out>  'コントロール配列（BigB）
-
-
-
     Private Sub FormMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo ErrHand
         ' PicName is indexed directly by photo number, from 0 to LimitPageNo * 10.

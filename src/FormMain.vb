@@ -69,10 +69,10 @@ Partial Public Class FormMain
 	''' These arrays are Nothing until they are assigned. Indexing them before then throws a
 	''' NullReferenceException.
 	''' </summary>
-	Dim CtextBoxArray() As System.Windows.Forms.TextBox
-	Dim EtextBoxArray() As System.Windows.Forms.TextBox
-	Dim PicArray() As System.Windows.Forms.PictureBox
-	Dim BigArray() As System.Windows.Forms.Button
+	Dim CtextBoxArray() As System.Windows.Forms.TextBox 'コントロール配列（Textコメント）
+	Dim EtextBoxArray() As System.Windows.Forms.TextBox 'コントロール配列（TextExifデータ）
+	Dim PicArray() As System.Windows.Forms.PictureBox 'コントロール配列（Pic写真）
+	Dim BigArray() As System.Windows.Forms.Button 'コントロール配列（BigB）
 	''' <summary>
 	''' An upper bound of 9 gives ten elements, indexed 0 to 9, one per picture slot on a page.
 	''' </summary>
